@@ -489,11 +489,11 @@ Public Class Ribbon1
     End Sub
 
     Private Sub btnHumorKinds_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles btnHumorKinds.Click
-
+        mobjTools.DisplayHumor(btnHumorKinds.Label)
     End Sub
 
     Private Sub btnHumorWDRules_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles btnHumorWDRules.Click
-
+        mobjTools.DisplayHumor(btnHumorWDRules.Label)
     End Sub
 
     Private Sub btnStructuresSaveAs_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
