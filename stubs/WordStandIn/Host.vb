@@ -123,7 +123,7 @@ Namespace WordStandIn
         Private Sub Perform(ByVal action As Action)
             Dim objDoc = mobjHost.Application.ActiveDocument
             objDoc.Content.Text = mtxtDocument.Text.Replace(vbLf, vbCr)
-            mobjHost.Application.Selection.SetRange(mtxtDocument.SelectionStart, mtxtDocument.SelectionStart + mtxtDocument.SelectionLength)
+            mobjHost.Application.Selection.SetRange(mtxtDocument.SelectionStart, mtxtDocument.SelectionStart + mtxtDocument.SelectedText.Length)
             action()
             ShowDocument()
         End Sub
