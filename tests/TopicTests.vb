@@ -3,7 +3,7 @@ Imports Xunit
 
 Public Class TopicTests
     <Fact>
-    Public Sub PickingATopicOrAHumorButtonShowsItsText()
+    Public Sub PickingATopicShowsItsText()
         For Each strPair In {"ddlEmotions:Emotions.txt", "ddlBodyLanguage:BodyLanguage.txt", "ddlDisorders:MentalDisorders.txt",
                 "ddlCharacters:Characters.txt", "ddlDramaticElements:DramaticElements.txt"}
             Dim strParts = strPair.Split(":"c)
@@ -11,6 +11,10 @@ Public Class TopicTests
             Dim strName = Names(strParts(1))(1)
             Assert.Equal(Fields(strParts(1), strName)(1), WindowText(strName))
         Next
+    End Sub
+
+    <Fact>
+    Public Sub EachHumorButtonShowsItsText()
         For Each strButton In {"btnHumorKinds", "btnHumorWDRules"}
             Button(strButton).PerformClick()
             Dim strLabel = Button(strButton).Label
