@@ -134,11 +134,10 @@ Namespace WordStandIn
             mtxtDocument.Text = objDoc.Content.Text.Replace(vbCr, vbLf)
             mtxtDocument.Select(mobjHost.Application.Selection.Start, mobjHost.Application.Selection.End - mobjHost.Application.Selection.Start)
             mlstNotes.Items.Clear()
-            For Each objNote In objDoc.Footnotes
-                mlstNotes.Items.Add("Footnote after """ & objDoc.Range(0, objNote.Reference.Start).Text.Split(" "c).Last() & """: " & objNote.Range.Text)
-            Next
-            For Each objNote In objDoc.Endnotes
-                mlstNotes.Items.Add("Endnote after """ & objDoc.Range(0, objNote.Reference.Start).Text.Split(" "c).Last() & """: " & objNote.Range.Text)
+            For Each objKind In {("Footnote", objDoc.Footnotes), ("Endnote", objDoc.Endnotes)}
+                For Each objNote In objKind.Item2
+                    mlstNotes.Items.Add(objKind.Item1 & " after """ & objDoc.Range(0, objNote.Reference.Start).Text.Split(" "c).Last() & """: " & objNote.Range.Text)
+                Next
             Next
         End Sub
 
