@@ -159,7 +159,7 @@ Public Class Ribbon1
 
             ' The buttons are added in array order: the templates, then Save As, then Delete.
             For lngIdx = 0 To mcbbStructures.Length - 1
-                ddlStructures.Buttons.Add((mcbbStructures(lngIdx)))
+                ddlStructures.Buttons.Add(mcbbStructures(lngIdx))
             Next
 
         Catch ex As Exception
@@ -198,7 +198,7 @@ Public Class Ribbon1
             AddHandler ddlEmotions.SelectionChanged, AddressOf btnEmotions_Click
 
             For lngElement = 0 To lngArrLen - 1
-                ddlEmotions.Items.Add((mddiEmotions(lngElement)))
+                ddlEmotions.Items.Add(mddiEmotions(lngElement))
             Next
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace)
@@ -230,7 +230,7 @@ Public Class Ribbon1
             AddHandler ddlBodyLanguage.SelectionChanged, AddressOf btnBodyLanguage_Click
 
             For lngElement = 0 To lngArrLen - 1
-                ddlBodyLanguage.Items.Add((mddiBodyLanguage(lngElement)))
+                ddlBodyLanguage.Items.Add(mddiBodyLanguage(lngElement))
             Next
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace)
@@ -262,7 +262,7 @@ Public Class Ribbon1
             AddHandler ddlDisorders.SelectionChanged, AddressOf btnDisorders_Click
 
             For lngElement = 0 To lngArrLen - 1
-                ddlDisorders.Items.Add((mddiMentalDisorders(lngElement)))
+                ddlDisorders.Items.Add(mddiMentalDisorders(lngElement))
             Next
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace)
@@ -294,7 +294,7 @@ Public Class Ribbon1
             AddHandler ddlCharacters.SelectionChanged, AddressOf btnCharacters_Click
 
             For lngElement = 0 To lngArrLen - 1
-                ddlCharacters.Items.Add((mddiCharacters(lngElement)))
+                ddlCharacters.Items.Add(mddiCharacters(lngElement))
             Next
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace)
@@ -325,7 +325,7 @@ Public Class Ribbon1
             AddHandler ddlDramaticElements.SelectionChanged, AddressOf btnDramaticEle_Click
 
             For lngElement = 0 To lngArrLen - 1
-                ddlDramaticElements.Items.Add((mddiDramaticElements(lngElement)))
+                ddlDramaticElements.Items.Add(mddiDramaticElements(lngElement))
             Next
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace)
@@ -357,7 +357,7 @@ Public Class Ribbon1
             AddHandler ddlPlots.SelectionChanged, AddressOf btnPlots_Click
 
             For lngElement = 0 To lngArrLen - 1
-                ddlPlots.Items.Add((mddiPlots(lngElement)))
+                ddlPlots.Items.Add(mddiPlots(lngElement))
             Next
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace)
