@@ -366,9 +366,6 @@ Public Class Ribbon1
     End Sub
 
     Private Sub Ribbon1_Load(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonUIEventArgs) Handles MyBase.Load
-        Dim lngInt As Integer
-
-        lngInt = 0
     End Sub
 
     Private Sub btnEmotions_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
@@ -430,15 +427,10 @@ Public Class Ribbon1
     End Sub
 
     Private Sub btnParse_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles btnParse.Click
-        Dim lngInt As Integer
-        lngInt = 0
         mobjTools.ParseDoc(Globals.ThisAddIn.Application)
     End Sub
 
     Private Sub btnInsertNote_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles btnInsertNote.Click
-        Dim lngInt As Integer
-        lngInt = 0
-
         mobjTools.CreateFootnote(Globals.ThisAddIn.Application)
     End Sub
 

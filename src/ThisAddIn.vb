@@ -19,8 +19,6 @@ Public Class ThisAddIn
 
     Private Sub ThisAddIn_Startup() Handles Me.Startup
 
-        Dim intError As Integer = 0
-
         mapplWord = Globals.ThisAddIn.Application
         ' No separator is added, so AppDataPath must already end with a backslash for the
         ' Structures folder path to be well formed.
@@ -29,8 +27,6 @@ Public Class ThisAddIn
     End Sub
 
     Private Sub ThisAddIn_Shutdown(sender As Object, e As EventArgs) Handles Me.Shutdown
-
-        Dim intError As Integer = 0
 
         'Save the Addin's template.
         Try
@@ -56,7 +52,6 @@ Public Class ThisAddIn
     End Sub
 
     Private Sub SetCustomizationContext(ByRef papplWord As Word.Application)
-        Dim intError As Integer = 0
 
     End Sub
 
