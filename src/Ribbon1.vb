@@ -386,12 +386,12 @@ Public Class Ribbon1
     End Sub
 
     Private Sub btnBodyLanguage_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
-        Dim objEmotion As RibbonDropDown
+        Dim objBodyLanguage As RibbonDropDown
         Dim lngIdx As Integer
         Dim strBodyLanguage As String
 
-        objEmotion = sender
-        lngIdx = objEmotion.SelectedItemIndex
+        objBodyLanguage = sender
+        lngIdx = objBodyLanguage.SelectedItemIndex
         ' The index maps onto arrBodyLanguage because bodyLanguageDDL adds the items in the same
         ' order.
         strBodyLanguage = mobjTools.arrBodyLanguage(lngIdx)
